@@ -13,7 +13,7 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class AutoPostBack : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 		protected System.Web.UI.WebControls.DropDownList ddlSelectionChanged;
 		protected System.Web.UI.WebControls.DropDownList ddlVisibleMonthChanged;
 		protected System.Web.UI.WebControls.Label lblSelection;

@@ -17,8 +17,8 @@ namespace UltimateCalendarCS
 		/// This page only hosts the controls. All behaviour comes from their client-side script, so
 		/// the code-behind wires nothing but Load.
 		/// </summary>
-		protected Bellevia.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker1;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 		protected System.Web.UI.WebControls.Label lblClientAPIEvents;
 		protected System.Web.UI.WebControls.DropDownList ddlDateFormat;
 	

@@ -16,7 +16,7 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class Culture : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 		protected System.Web.UI.WebControls.TextBox txtSelectedDate;
 	
 		protected System.Web.UI.WebControls.DropDownList ddlCulture;
@@ -55,7 +55,7 @@ namespace UltimateCalendarCS
 		
 		/// <summary>
 		/// This fills the culture list sorted by English name, with the culture name as each item's
-		/// value. SortedList.Add throws if two specific cultures share an English name. The initial
+		/// value. Specific cultures that share an English name are listed once, as the last of them. The initial
 		/// selection is the server's current culture, and if its name is not found, IndexOf returns
 		/// -1 and nothing is selected.
 		/// </summary>
@@ -65,7 +65,7 @@ namespace UltimateCalendarCS
 			
 			foreach (CultureInfo cultureInfo in CultureInfo.GetCultures(CultureTypes.SpecificCultures))
 			{
-				sl.Add(cultureInfo.EnglishName, cultureInfo.Name);
+				sl[cultureInfo.EnglishName] = cultureInfo.Name;
 			}
 
 			foreach (string key in sl.Keys)

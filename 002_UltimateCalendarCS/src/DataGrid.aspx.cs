@@ -92,7 +92,7 @@ namespace UltimateCalendarCS
 			string LastName = ((TextBox)e.Item.FindControl("txtLastName")).Text;
 			// The raw text box value is read, so it may be in any format or empty. It is only
 			// HTML-encoded for display.
-			string BirthDate = ((Bellevia.WebControls.UltimateCalendar.UltimateDatePicker)e.Item.FindControl("UltimateDatePicker1")).DatePickerTextBox.Text;
+			string BirthDate = ((Karamasoft.WebControls.UltimateCalendar.UltimateDatePicker)e.Item.FindControl("UltimateDatePicker1")).DatePickerTextBox.Text;
 
 			// The edit index is reset before rebinding so that the row leaves edit mode.
 			DataGrid1.EditItemIndex = -1;

@@ -13,9 +13,9 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class DatePickerMulti : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker1;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker2;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker2;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 		protected System.Web.UI.WebControls.TextBox txtFrom;
 		protected System.Web.UI.WebControls.TextBox txtTo;
 		protected System.Web.UI.WebControls.Button btnSubmit;

@@ -13,8 +13,8 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class DatePickerSingle : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateDatePicker UltimateDatePicker1;
 	
 		protected System.Web.UI.WebControls.DropDownList ddlShowCalendarOnTextClick;
 		protected System.Web.UI.WebControls.DropDownList ddlReadOnly;

@@ -13,7 +13,7 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class DisabledDays : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 	
 		/// <summary>
 		/// The disabled dates are added on every request, relative to today. Running this again

@@ -13,7 +13,7 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class FilterTransition : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 	
 		/// <summary>
 		/// The effect is set up entirely in markup, so this handler is empty.

@@ -18,7 +18,7 @@ namespace UltimateCalendarCS
 		protected System.Web.UI.WebControls.DropDownList ddlMonthPadding;
 		protected System.Web.UI.WebControls.DropDownList ddlMonthSpacing;
 		protected System.Web.UI.WebControls.DropDownList ddlShowMultiMonthTitle;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 	
 		private void Page_Load(object sender, System.EventArgs e)
 		{

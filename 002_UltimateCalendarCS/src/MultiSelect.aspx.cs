@@ -15,7 +15,7 @@ namespace UltimateCalendarCS
 	{
 		protected System.Web.UI.WebControls.DropDownList ddlAutoPostBack;
 		protected System.Web.UI.WebControls.Label lblSelectedDates;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 	
 		private void Page_Load(object sender, System.EventArgs e)
 		{

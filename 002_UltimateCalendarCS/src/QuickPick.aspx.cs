@@ -16,7 +16,7 @@ namespace UltimateCalendarCS
 		protected System.Web.UI.WebControls.DropDownList ddlYearsBefore;
 		protected System.Web.UI.WebControls.DropDownList ddlYearsAfter;
 		protected System.Web.UI.WebControls.DropDownList ddlQuickPick;
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 	
 		private void Page_Load(object sender, System.EventArgs e)
 		{

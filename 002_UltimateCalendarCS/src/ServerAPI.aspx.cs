@@ -14,7 +14,7 @@ namespace UltimateCalendarCS
 	/// </summary>
 	public class ServerAPI : System.Web.UI.Page
 	{
-		protected Bellevia.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
+		protected Karamasoft.WebControls.UltimateCalendar.UltimateCalendar UltimateCalendar1;
 	
 		private void Page_Load(object sender, System.EventArgs e)
 		{
