@@ -150,6 +150,13 @@ namespace Karamasoft.WebControls.UltimateCalendar
 			RegisterScript(Page);
 		}
 
+		// Its children's view state can come back without its own, which the base calendar does not expect.
+		protected override void LoadViewState(object savedState)
+		{
+			if (savedState != null)
+				base.LoadViewState(savedState);
+		}
+
 		protected override void RaisePostBackEvent(string argument)
 		{
 			if (argument.StartsWith("V"))
