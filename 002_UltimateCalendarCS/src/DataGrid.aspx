@@ -1,4 +1,4 @@
-<%@ Page AutoEventWireup="false" Inherits="UltimateCalendarCS.DataGrid" %>
+<%@ Page AutoEventWireup="false" ValidateRequest="false" Inherits="UltimateCalendarCS.DataGrid" %>
 <%@ Register TagPrefix="uc" Namespace="Karamasoft.WebControls.UltimateCalendar" Assembly="UltimateCalendar" %>
 <!DOCTYPE html>
 <html>

@@ -1,4 +1,4 @@
-<%@ Page AutoEventWireup="false" Inherits="UltimateCalendarCS.DatePickerMulti" %>
+<%@ Page AutoEventWireup="false" ValidateRequest="false" Inherits="UltimateCalendarCS.DatePickerMulti" %>
 <%@ Register TagPrefix="uc" Namespace="Karamasoft.WebControls.UltimateCalendar" Assembly="UltimateCalendar" %>
 <!DOCTYPE html>
 <html>

@@ -1,4 +1,4 @@
-<%@ Page AutoEventWireup="false" Inherits="UltimateCalendarCS.UserControl" %>
+<%@ Page AutoEventWireup="false" ValidateRequest="false" Inherits="UltimateCalendarCS.UserControl" %>
 <%@ Register TagPrefix="user" TagName="UltimateCalendarUser" Src="UltimateCalendarUser.ascx" %>
 <!DOCTYPE html>
 <html>
