@@ -19,13 +19,13 @@ Public NotInheritable Class Site
             root = Path.GetDirectoryName(root)
         End While
         server = Process.Start(New ProcessStartInfo("bash", "serve.sh 001_UltimateCalendarVB 8091") With {.WorkingDirectory = root})
+        ' nginx answers 502 until Mono listens.
         For i As Integer = 0 To 100
             Try
-                client.GetAsync(Url).Wait()
-                Return
+                If client.GetAsync(Url).Result.StatusCode <> Net.HttpStatusCode.BadGateway Then Return
             Catch ex As AggregateException
-                Threading.Thread.Sleep(300)
             End Try
+            Threading.Thread.Sleep(300)
         Next
     End Sub
 

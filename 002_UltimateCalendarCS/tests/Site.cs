@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Net;
 using System.Net.Http;
 using System.Text.RegularExpressions;
 using System.Threading;
@@ -23,10 +24,11 @@ namespace UltimateCalendarCS.Tests
             while (!File.Exists(Path.Combine(root, "serve.sh")))
                 root = Path.GetDirectoryName(root);
             process = Process.Start(new ProcessStartInfo("bash", "serve.sh 002_UltimateCalendarCS 8092") { WorkingDirectory = root });
-            for (int i = 0; ; i++)
+            // nginx answers 502 until Mono listens.
+            for (int i = 0; i < 100; i++, Thread.Sleep(300))
             {
-                try { client.GetAsync(Url).Wait(); return; }
-                catch (AggregateException) when (i < 100) { Thread.Sleep(300); }
+                try { if (client.GetAsync(Url).Result.StatusCode != HttpStatusCode.BadGateway) return; }
+                catch (AggregateException) { }
             }
         }
 
