@@ -102,9 +102,11 @@ namespace UltimateCalendarCS
 
 		public void DataGrid1_Delete(Object sender, DataGridCommandEventArgs e)
 		{
-			string FirstName = ((Label)e.Item.FindControl("lblFirstName")).Text;
-			string LastName = ((Label)e.Item.FindControl("lblLastName")).Text;
-			string BirthDate = ((Label)e.Item.FindControl("lblBirthDate")).Text;
+			// A row in edit mode holds its text boxes and date picker in place of the labels.
+			bool editing = e.Item.ItemType == ListItemType.EditItem;
+			string FirstName = editing ? ((TextBox)e.Item.FindControl("txtFirstName")).Text : ((Label)e.Item.FindControl("lblFirstName")).Text;
+			string LastName = editing ? ((TextBox)e.Item.FindControl("txtLastName")).Text : ((Label)e.Item.FindControl("lblLastName")).Text;
+			string BirthDate = editing ? ((Karamasoft.WebControls.UltimateCalendar.UltimateDatePicker)e.Item.FindControl("UltimateDatePicker1")).DatePickerTextBox.Text : ((Label)e.Item.FindControl("lblBirthDate")).Text;
 
 			lblStatus.Text = "\"" + HttpUtility.HtmlEncode(FirstName + " " + LastName + " " + BirthDate) + "\"" + " would be deleted if the data source wasn't read-only.";
 			LoadCustomers();

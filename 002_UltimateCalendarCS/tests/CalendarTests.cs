@@ -99,6 +99,7 @@ namespace UltimateCalendarCS.Tests
             Assert.Contains(month.AddMonths(2).ToString("MMMM yyyy"), page.Html);
             Assert.StartsWith("[Server-Side] Selected Date", page.Text("lblSelection"));
             page = page.Choose("ddlSelectionChanged", "False");
+            Assert.Contains("id=\"UltimateCalendar1_sel\" value=\"" + WebPage.Days(today) + "\" data-single", page.Html);
             Assert.DoesNotContain("__doPostBack('UltimateCalendar1','" + WebPage.Days(today) + "')", page.Html);
             page = page.PostBack("", "", "UltimateCalendar1", WebPage.Days(today.AddDays(1)).ToString(), "ibLeftThree.x", "1", "ibLeftThree.y", "1");
             Assert.Equal("[Server-Side] Selected Date: " + today.AddDays(1).ToString("M/d/yyyy", CultureInfo.InvariantCulture), page.Text("lblSelection"));
@@ -137,6 +138,7 @@ namespace UltimateCalendarCS.Tests
             Assert.Equal(4, Regex.Matches(page.Html, "padding:10px").Count);
             Assert.Contains("<table id=\"UltimateCalendar1\" cellspacing=\"10\">", page.Html);
             Assert.Contains("<td align=\"center\" colspan=\"2\">", page.Html);
+            Assert.Contains("__doPostBack('UltimateCalendar1','V" + WebPage.Days(month.AddMonths(-4)) + "')", page.Html);
             page = page.Choose("ddlShowMultiMonthTitle", "False");
             Assert.DoesNotContain(" - ", page.Html);
             Assert.Contains("> " + month.AddMonths(3).ToString("MMMM yyyy") + " <a", page.Html);

@@ -81,6 +81,7 @@ namespace UltimateCalendarCS.Tests
             Assert.DoesNotContain("txtFirstName", page.Html);
 
             page = page.PostBack(Command(page, 2, "Edit"));
+            Assert.Equal("\"Andrew Fuller 02/19/1972\" would be deleted if the data source wasn't read-only.", page.PostBack(Command(page, 2, "Delete")).Text("lblStatus"));
             page = page.PostBack(Command(page, 2, "Cancel"));
             Assert.DoesNotContain("txtFirstName", page.Html);
             page = page.PostBack(Command(page, 3, "Delete"));

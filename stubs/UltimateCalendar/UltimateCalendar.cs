@@ -238,7 +238,8 @@ namespace Karamasoft.WebControls.UltimateCalendar
 				List<string> selected = new List<string>();
 				foreach (DateTime day in SelectedDates)
 					selected.Add(Days(day).ToString());
-				writer.Write("<input type=\"hidden\" name=\"{0}\" id=\"{1}_sel\" value=\"{2}\" />", UniqueID, ClientID, string.Join(",", selected));
+				writer.Write("<input type=\"hidden\" name=\"{0}\" id=\"{1}_sel\" value=\"{2}\"{3} />", UniqueID, ClientID, string.Join(",", selected),
+					SelectionMode == CalendarSelectionMode.Day ? " data-single=\"true\"" : "");
 			}
 			if (IsPopup)
 				writer.Write("</div>");
@@ -266,7 +267,7 @@ namespace Karamasoft.WebControls.UltimateCalendar
 				text += "</select>";
 			}
 			if (ShowNextPrevMonth)
-				text = (previous ? Link("V" + Days(from.AddMonths(-1)), PrevMonthText) : "") + " " + text + " " + (next ? Link("V" + Days(to.AddMonths(1)), NextMonthText) : "");
+				text = (previous ? Link("V" + Days(from.AddMonths(-Math.Max(MonthCount, 1))), PrevMonthText) : "") + " " + text + " " + (next ? Link("V" + Days(to.AddMonths(1)), NextMonthText) : "");
 			TableCell cell = new TableCell { Text = text, ColumnSpan = columns, HorizontalAlign = HorizontalAlign.Center };
 			cell.ApplyStyle(TitleStyle);
 			cell.RenderControl(writer);

@@ -22,7 +22,8 @@ function UltimateDatePicker_Format(date, format) {
 }
 
 // A day picked in a calendar that a picker opened goes into that picker's box; in any other calendar
-// it is selected or unselected, and the selection waits in the hidden field for the next postback.
+// it is selected or unselected (in a single-day calendar it replaces the day picked before), and the
+// selection waits in the hidden field for the next postback.
 function UltimateCalendar_Click(link, calendarId, days) {
     var date = new Date(2000, 0, 1 + days), box = UltimateCalendar_Box[calendarId];
     if (box) {
@@ -33,6 +34,12 @@ function UltimateCalendar_Click(link, calendarId, days) {
     }
     var field = document.getElementById(calendarId + '_sel');
     var list = field.value ? field.value.split(',') : [], at = list.indexOf(String(days));
+    if (at < 0 && field.getAttribute('data-single')) {
+        var cells = document.getElementById(calendarId).getElementsByTagName('td');
+        for (var i = 0; i < cells.length; i++)
+            if (cells[i].style.backgroundColor == 'silver') cells[i].style.backgroundColor = '';
+        list = [];
+    }
     if (at < 0) list.push(days); else list.splice(at, 1);
     field.value = list.join(',');
     link.parentNode.style.backgroundColor = at < 0 ? 'silver' : '';
