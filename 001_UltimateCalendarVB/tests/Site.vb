@@ -52,7 +52,7 @@ Public Class SiteCollection
 End Class
 
 Public Class WebPage
-    Private Shared ReadOnly zenith As New Date(2000, 1, 1)
+    Private Shared ReadOnly epoch As New Date(2000, 1, 1)
     Private ReadOnly page As String
     Public ReadOnly Html As String
 
@@ -102,13 +102,13 @@ Public Class WebPage
     End Function
 
     Public Shared Function Days(day As Date) As Integer
-        Return (day - zenith).Days
+        Return (day - epoch).Days
     End Function
 
     ' The calendar's day cells that can be picked, by their date.
     Public Function Days() As Dictionary(Of Date, String)
         Return Regex.Matches(Html, "<td[^>]*>(?:(?!<td|</td>).)*?[',](\d{4,5})'?\)(?:(?!<td).)*?</td>", RegexOptions.Singleline) _
-            .ToDictionary(Function(cell) zenith.AddDays(Integer.Parse(cell.Groups(1).Value)), Function(cell) cell.Value)
+            .ToDictionary(Function(cell) epoch.AddDays(Integer.Parse(cell.Groups(1).Value)), Function(cell) cell.Value)
     End Function
 
     Public Function Text(id As String) As String

@@ -57,7 +57,7 @@ namespace UltimateCalendarCS.Tests
 
     public class WebPage
     {
-        static readonly DateTime zenith = new DateTime(2000, 1, 1);
+        static readonly DateTime epoch = new DateTime(2000, 1, 1);
         readonly string page;
         public readonly string Html;
 
@@ -121,14 +121,14 @@ namespace UltimateCalendarCS.Tests
 
         public static int Days(DateTime day)
         {
-            return (day - zenith).Days;
+            return (day - epoch).Days;
         }
 
         // The calendar's day cells that can be picked, by their date.
         public Dictionary<DateTime, string> Days()
         {
             return Regex.Matches(Html, @"<td[^>]*>(?:(?!<td|</td>).)*?[',](\d{4,5})'?\)(?:(?!<td).)*?</td>", RegexOptions.Singleline)
-                .ToDictionary(cell => zenith.AddDays(int.Parse(cell.Groups[1].Value)), cell => cell.Value);
+                .ToDictionary(cell => epoch.AddDays(int.Parse(cell.Groups[1].Value)), cell => cell.Value);
         }
 
         public string Text(string id)

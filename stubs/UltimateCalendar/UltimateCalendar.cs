@@ -69,7 +69,7 @@ namespace Karamasoft.WebControls.UltimateCalendar
 
 	public class UltimateCalendar : System.Web.UI.WebControls.Calendar, IPostBackDataHandler
 	{
-		static readonly DateTime zenith = new DateTime(2000, 1, 1);
+		static readonly DateTime epoch = new DateTime(2000, 1, 1);
 		static string script;
 		readonly List<DateTime> disabledDates = new List<DateTime>();
 		readonly SpecialDateCollection specialDates = new SpecialDateCollection();
@@ -114,7 +114,7 @@ namespace Karamasoft.WebControls.UltimateCalendar
 
 		static int Days(DateTime date)
 		{
-			return (date - zenith).Days;
+			return (date - epoch).Days;
 		}
 
 		// The one client script of the stand-in, shared with UltimateDatePicker.
@@ -162,14 +162,14 @@ namespace Karamasoft.WebControls.UltimateCalendar
 			if (argument.StartsWith("V"))
 			{
 				DateTime previous = VisibleDate;
-				VisibleDate = zenith.AddDays(int.Parse(argument.Substring(1)));
+				VisibleDate = epoch.AddDays(int.Parse(argument.Substring(1)));
 				if (AutoPostBackOnVisibleMonthChanged)
 					OnVisibleMonthChanged(VisibleDate, previous);
 				return;
 			}
 			// A day is "n"; a week or a month is "Rn_count".
 			string[] parts = argument.TrimStart('R').Split('_');
-			DateTime first = zenith.AddDays(int.Parse(parts[0]));
+			DateTime first = epoch.AddDays(int.Parse(parts[0]));
 			SelectedDates.SelectRange(first, first.AddDays(parts.Length > 1 ? int.Parse(parts[1]) - 1 : 0));
 			OnSelectionChanged();
 		}
@@ -180,7 +180,7 @@ namespace Karamasoft.WebControls.UltimateCalendar
 		{
 			List<DateTime> posted = new List<DateTime>();
 			foreach (string day in postCollection[postDataKey].Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries))
-				posted.Add(zenith.AddDays(int.Parse(day)));
+				posted.Add(epoch.AddDays(int.Parse(day)));
 			posted.Sort();
 			bool changed = posted.Count != SelectedDates.Count;
 			for (int i = 0; !changed && i < posted.Count; i++)
