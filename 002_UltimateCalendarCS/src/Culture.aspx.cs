@@ -61,16 +61,16 @@ namespace UltimateCalendarCS
 		/// </summary>
 		private void LoadCultures()
 		{
-			System.Collections.SortedList sl = new System.Collections.SortedList();
+			System.Collections.SortedList cultureNames = new System.Collections.SortedList();
 			
 			foreach (CultureInfo cultureInfo in CultureInfo.GetCultures(CultureTypes.SpecificCultures))
 			{
-				sl[cultureInfo.EnglishName] = cultureInfo.Name;
+				cultureNames[cultureInfo.EnglishName] = cultureInfo.Name;
 			}
 
-			foreach (string key in sl.Keys)
+			foreach (string key in cultureNames.Keys)
 			{
-				ddlCulture.Items.Add(new ListItem(key, sl[key].ToString()));
+				ddlCulture.Items.Add(new ListItem(key, cultureNames[key].ToString()));
 			}
 
 			ddlCulture.SelectedIndex = ddlCulture.Items.IndexOf(ddlCulture.Items.FindByText(System.Globalization.CultureInfo.CurrentCulture.EnglishName));

@@ -47,29 +47,29 @@ namespace UltimateCalendarCS
 		{
 			// The season image lives in the header template, Controls[0], and the proverb in the
 			// footer, Controls[1]. If either is missing, the cast or the Src assignment throws.
-			HtmlImage sImage = (HtmlImage)UltimateCalendar1.Controls[0].FindControl("season");
+			HtmlImage seasonImage = (HtmlImage)UltimateCalendar1.Controls[0].FindControl("season");
 
 			// Each season is three months, with December grouped with January and February. Any
 			// month outside 1 to 12 leaves the image unchanged.
 			if (visibleMonth == 12 || visibleMonth == 1 || visibleMonth == 2)
 			{
 				// Winter
-				sImage.Src = "Winter.jpg";
+				seasonImage.Src = "Winter.jpg";
 			}
 			else if (visibleMonth == 3 || visibleMonth == 4 || visibleMonth == 5)
 			{
 				// Spring
-				sImage.Src = "Spring.jpg";
+				seasonImage.Src = "Spring.jpg";
 			}
 			else if (visibleMonth == 6 || visibleMonth == 7 || visibleMonth == 8)
 			{
 				// Summer
-				sImage.Src = "Summer.jpg";
+				seasonImage.Src = "Summer.jpg";
 			}
 			else if (visibleMonth == 9 || visibleMonth == 10 || visibleMonth == 11)
 			{
 				// Autumn
-				sImage.Src = "Autumn.jpg";
+				seasonImage.Src = "Autumn.jpg";
 			}
 		}
 
